@@ -563,6 +563,20 @@ Fehler:
         Loop
         Clipboard.SetDataObject(My_DataRow)
     End Sub
+    Private Sub DruckenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DruckenToolStripMenuItem.Click
+        Druck_Initialisierung()
+        If PrintInitialisierung Then
+            PrintPreview = False
+            PrintDocument.Print()
+        End If
+    End Sub
+    Private Sub SeitenansichtToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SeitenansichtToolStripMenuItem.Click
+        Druck_Initialisierung()
+        If PrintInitialisierung Then
+            PrintPreview = True
+            PrintDocument.Preview()
+        End If
+    End Sub
 
     Friend Shared PrintNewPage As Boolean
     Friend Shared PrintPreview As Boolean

@@ -47,7 +47,7 @@ Public Class PrintDataView
         Dim printFont As Font = New Font("Arial", 7, FontStyle.Regular)
 
         Dim i As Integer
-        Dim filterCount As Integer = 1
+        Dim filterCount As Integer = 0
 
         ' Here x holds the vertical position and y the left edge of each column.
         Dim x As Integer = e.MarginBounds.Top()
@@ -89,8 +89,8 @@ Public Class PrintDataView
 
 
                         ' Worked out once, on page one, from how many rows fit there. filterCount
-                        ' is one more than the rows drawn so far. For example, with 100 visible
-                        ' rows and 39 drawn, 100 / 40 rounds up to 3 pages.
+                        ' is the rows drawn so far. For example, with 100 visible rows and 39
+                        ' drawn, 100 / 39 rounds up to 3 pages.
                         Form1.PrintPageCount = Math.Ceiling(totalRows / filterCount).ToString
 
 
