@@ -505,7 +505,7 @@ Fehler:
             If My_DataRows.Visible Then
                 My_DataRow = ""
                 For Each My_Cell In My_DataRows.Cells
-                    My_DataRow = My_DataRow & My_Cell.Value.ToString() & vbTab
+                    My_DataRow = My_DataRow & Convert.ToString(My_Cell.Value) & vbTab
                 Next
                 ObjWriteDgnInfo.WriteLine(My_DataRow)
             End If
@@ -555,7 +555,7 @@ Fehler:
             My_DataRows = DataView.Rows(PrintRowPos)
             If My_DataRows.Visible Then
                 For Each My_Cell In My_DataRows.Cells
-                    My_DataRow = My_DataRow & My_Cell.Value.ToString() & vbTab
+                    My_DataRow = My_DataRow & Convert.ToString(My_Cell.Value) & vbTab
                 Next
                 My_DataRow = My_DataRow & vbNewLine
             End If
@@ -676,7 +676,7 @@ Fehler:
         AlleWerteArray.Sort()
         My_FilterArrayComboBox.Clear()
         For j = 0 To AlleWerteArray.Count - 1
-            Wert = CStr(AlleWerteArray(j))
+            Wert = Convert.ToString(AlleWerteArray(j))
             ' Starting from "(Alle)" means a cell whose text is "(Alle)" at the head of the sorted
             ' list is never offered as a filter value.
             If Wert <> Alle Then
@@ -860,7 +860,7 @@ Fehler:
                 If sender.SelectedItem = "(Alle)" Then
                     DataView.Rows(My_RowsCount).Visible = True
                     sender.BackColor = Color.White
-                ElseIf DataView.Rows(My_RowsCount).Cells(SpaltenNummer).Value.ToString() = sender.SelectedItem Then
+                ElseIf Convert.ToString(DataView.Rows(My_RowsCount).Cells(SpaltenNummer).Value) = sender.SelectedItem Then
                     DataView.Rows(My_RowsCount).Visible = True
                     sender.BackColor = Color.LightSkyBlue
                 Else
@@ -871,7 +871,7 @@ Fehler:
             For i = 0 To My_ComboBoxArray.Length - 1
                 If sender.name <> "ComboBox_Array" & CStr(i) And (My_ComboBoxArray(i).Text <> "(Alle)") Then
                     For My_RowsCount = 0 To DataView.Rows.Count - 1 Step 1
-                        If DataView.Rows(My_RowsCount).Visible And Not (DataView.Rows(My_RowsCount).Cells(i).Value.ToString() = My_ComboBoxArray(i).Text) Then
+                        If DataView.Rows(My_RowsCount).Visible And Not (Convert.ToString(DataView.Rows(My_RowsCount).Cells(i).Value) = My_ComboBoxArray(i).Text) Then
                             DataView.Rows(My_RowsCount).Visible = False
                         End If
                     Next

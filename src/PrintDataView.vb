@@ -151,13 +151,13 @@ Public Class PrintDataView
                         ' border.
                         If (Form1.PrintColumnTypes(i) Is GetType(DataGridViewTextBoxColumn)) OrElse (Form1.PrintColumnTypes(i) Is GetType(DataGridViewLinkColumn)) Then
 
-                            e.Graphics.DrawString(cell.Value.ToString, printFont, New SolidBrush(cell.InheritedStyle.ForeColor), New RectangleF(Form1.PrintColumnLefts(i), x, Form1.PrintColumnWidths(i), h), Form1.PrintStringFormat)
+                            e.Graphics.DrawString(Convert.ToString(cell.Value), printFont, New SolidBrush(cell.InheritedStyle.ForeColor), New RectangleF(Form1.PrintColumnLefts(i), x, Form1.PrintColumnWidths(i), h), Form1.PrintStringFormat)
 
                         ElseIf (Form1.PrintColumnTypes(i) Is GetType(DataGridViewButtonColumn)) Then
 
                             ' A single shared button is resized and drawn to a bitmap for each
                             ' cell.
-                            Form1.PrintButton.Text = cell.Value.ToString
+                            Form1.PrintButton.Text = Convert.ToString(cell.Value)
                             Form1.PrintButton.Size = New Size(Form1.PrintColumnWidths(i), h) 'new size
                             Dim bmp As New Bitmap(Form1.PrintButton.Width, Form1.PrintButton.Height) 'create a bitmap
                             Form1.PrintButton.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height)) 'draw button to bitmap
@@ -185,7 +185,7 @@ Public Class PrintDataView
                             ' The combo box is drawn without text, and the value is drawn over it.
                             ' The width is cut by 16 so the text stays clear of the drop-down
                             ' arrow.
-                            e.Graphics.DrawString(cell.Value.ToString, cell.InheritedStyle.Font, New SolidBrush(cell.InheritedStyle.ForeColor), New RectangleF(Form1.PrintColumnLefts(i) + 1, x, Form1.PrintColumnWidths(i) - 16, h), Form1.PrintStringFormatComboBox)
+                            e.Graphics.DrawString(Convert.ToString(cell.Value), cell.InheritedStyle.Font, New SolidBrush(cell.InheritedStyle.ForeColor), New RectangleF(Form1.PrintColumnLefts(i) + 1, x, Form1.PrintColumnWidths(i) - 16, h), Form1.PrintStringFormatComboBox)
 
                         ElseIf (Form1.PrintColumnTypes(i) Is GetType(DataGridViewImageColumn)) Then
                             Dim cellSize As New Rectangle(Form1.PrintColumnLefts(i), x, Form1.PrintColumnWidths(i), h)

@@ -157,6 +157,13 @@ Public Class FormTests
                 F.FilterToolStripMenuItem.PerformClick()
                 Assert.Equal(SampleRows, VisibleRows(F))
                 Assert.Equal("Bereit", F.ToolStripStatusLabel.Text)
+                ' A property read that was skipped leaves a cell without a value: its box offers
+                ' it as an empty text.
+                F.DataView.Rows(0).Cells(2).Value = Nothing
+                F.FilterToolStripMenuItem.PerformClick()
+                Choose(2, "")
+                Assert.Equal({SampleRows(0).Replace("|13|", "||")}, VisibleRows(F))
+                F.FilterToolStripMenuItem.PerformClick()
             End Sub)
     End Sub
 
@@ -169,10 +176,12 @@ Public Class FormTests
                 Analyse(F, Sample)
                 F.FilterToolStripMenuItem.PerformClick()
                 Choose(Ebene, "5")
+                ' A cell without a value, as a skipped property read leaves it, is written empty.
+                F.DataView.Rows(1).Cells(2).Value = Nothing
                 F.SpeichernToolStripMenuItem.PerformClick()
                 F.FilterToolStripMenuItem.PerformClick()
             End Sub)
-        Assert.Equal(TabText({Header, SampleRows(1), SampleRows(2)}, Environment.NewLine), File.ReadAllText(LogFile, Encoding.Unicode))
+        Assert.Equal(TabText({Header, SampleRows(1).Replace("|14|", "||"), SampleRows(2)}, Environment.NewLine), File.ReadAllText(LogFile, Encoding.Unicode))
     End Sub
 
     <Fact>
@@ -182,9 +191,10 @@ Public Class FormTests
                 Analyse(F, Sample)
                 F.FilterToolStripMenuItem.PerformClick()
                 Choose(Ebene, "5")
+                F.DataView.Rows(1).Cells(2).Value = Nothing
                 F.KopierenToolStripMenuItem.PerformClick()
                 F.FilterToolStripMenuItem.PerformClick()
-                Assert.Equal(TabText({Header, SampleRows(1), SampleRows(2)}, vbNewLine), Clipboard.GetText())
+                Assert.Equal(TabText({Header, SampleRows(1).Replace("|14|", "||"), SampleRows(2)}, vbNewLine), Clipboard.GetText())
             End Sub)
     End Sub
 
@@ -219,10 +229,11 @@ Public Class FormTests
                 AddHandler Probe.PrintPage, Sub(Sender, E) Height = E.MarginBounds.Height
                 Probe.Print()
                 Dim RowsPerPage As Integer = (Height - 1) \ (F.DataView.Font.Height + 2)
-                ' One row more than a page holds is visible; as many again are hidden.
+                ' One row more than a page holds is visible; as many again are hidden. The ID64
+                ' cells are left without a value, as a skipped property read leaves them.
                 F.DataView.Rows.Clear()
                 For Number As Integer = 1 To 2 * RowsPerPage + 1
-                    F.DataView.Rows.Add(Number, 0, 0, False, "Linie (3)", "1", "0", "0", "0")
+                    F.DataView.Rows.Add(Number, 0, Nothing, False, "Linie (3)", "1", "0", "0", "0")
                     F.DataView.Rows(Number - 1).Visible = Number Mod 2 = 1
                 Next
                 F.DruckenToolStripMenuItem.PerformClick()
