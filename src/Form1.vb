@@ -133,6 +133,8 @@ Fehler:
                 ElseIf MyError = vbIgnore Then
                     Resume Next
                 Else
+                    ProgressBar.Visible = False
+                    ButtonStart.Enabled = True
                     Exit Sub
                 End If
             End If
@@ -464,6 +466,7 @@ Fehler:
         If TextFileName.Text <> MyFileName.Name() Then
             TextFileName.Text = MyFileName.Name()
         End If
+        MyFileName.Close()
     End Sub
 #End Region
 

@@ -48,7 +48,9 @@ Public Class Optionen
         End If
         If FolderDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
             TextBoxErrorLog.Text = FolderDialog.SelectedPath
+            FolderDialog.Dispose()
         Else
+            FolderDialog.Dispose()
             Exit Sub
         End If
 

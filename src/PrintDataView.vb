@@ -162,6 +162,7 @@ Public Class PrintDataView
                             Dim bmp As New Bitmap(Form1.PrintButton.Width, Form1.PrintButton.Height) 'create a bitmap
                             Form1.PrintButton.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height)) 'draw button to bitmap
                             e.Graphics.DrawImage(bmp, New Point(Form1.PrintColumnLefts(i), x)) 'draw bitmap to print graphics
+                            bmp.Dispose()
 
                         ElseIf (Form1.PrintColumnTypes(i) Is GetType(DataGridViewCheckBoxColumn)) Then
 
@@ -174,6 +175,8 @@ Public Class PrintDataView
                             ' by 18 cell puts it at (23, 2).
                             Form1.PrintCheckbox.DrawToBitmap(bmp, New Rectangle((bmp.Width - Form1.PrintCheckbox.Width) / 2, (bmp.Height - Form1.PrintCheckbox.Height) / 2, Form1.PrintCheckbox.Width, Form1.PrintCheckbox.Height))
                             e.Graphics.DrawImage(bmp, New Point(Form1.PrintColumnLefts(i), x))
+                            objGraphics.Dispose()
+                            bmp.Dispose()
 
                         ElseIf (Form1.PrintColumnTypes(i) Is GetType(DataGridViewComboBoxColumn)) Then
 
@@ -182,6 +185,7 @@ Public Class PrintDataView
                             Dim bmp As New Bitmap(Form1.PrintComboBox.Width, Form1.PrintComboBox.Height)
                             Form1.PrintComboBox.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
                             e.Graphics.DrawImage(bmp, New Point(Form1.PrintColumnLefts(i), x))
+                            bmp.Dispose()
                             ' The combo box is drawn without text, and the value is drawn over it.
                             ' The width is cut by 16 so the text stays clear of the drop-down
                             ' arrow.
