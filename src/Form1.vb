@@ -72,7 +72,6 @@ Public Class Form1
                 ObjUStation.OpenDesignFile(TextFileName.Text, True)
             End If
         End If
-        Dim My_CurrentModel As Object = ObjUStation.ActiveDesignFile
         My_AnzahlElements = ObjUStation.ActiveModelReference.GraphicalElementCache.Count
         ToolStripStatusLabel.Text = "Analyse läuft..."
         ProgressBar.Value = 0
@@ -80,13 +79,13 @@ Public Class Form1
         Me.Refresh()
         My_AktuellesElement = 0
         My_DgnInfoElementsCount = 0
-        Dim My_Element As Object
+        Dim My_ElementIndex As Integer
         With ObjUStation.ActiveModelReference.GraphicalElementCache
             ' The element cache is 1-based. The running counter, not the loop variable, is what
             ' goes into the grid.
-            For My_Element = 1 To .Count Step 1
+            For My_ElementIndex = 1 To .Count Step 1
                 My_AktuellesElement = My_AktuellesElement + 1
-                ElementInformationenAuslesen(.GetElement(My_Element), My_AktuellesElement)
+                ElementInformationenAuslesen(.GetElement(My_ElementIndex), My_AktuellesElement)
                 My_DgnInfoElementsCount = My_DgnInfoElementsCount + 1
                 My_DgnInfo = ""
                 ' Percentage of elements done. For example, 37 of 200 gives 18.5, which is
@@ -124,7 +123,7 @@ Fehler:
                 ObjWriteErrorLog.WriteLine("***")
                 Resume Next
             Else
-                Dim MyError As New Object
+                Dim MyError As MsgBoxResult
                 MyError = MsgBox("Modul: ButtonStart_Click" & vbNewLine & _
                 "Fehler-Nummer: " & Err.Number & _
                 "; Fehler-Beschreibung: " & Err.Description, MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Critical, "Fehlermeldung")
@@ -146,7 +145,7 @@ Fehler:
     ''' Reads one element and adds one grid row. Fields that fail to read keep their initial value,
     ''' because errors resume at the next statement.
     ''' </summary>
-    Private Sub ElementInformationenAuslesen(ByVal My_CurrentElement As Object, ByVal My_CurrentElementCount As String)
+    Private Sub ElementInformationenAuslesen(ByVal My_CurrentElement As Object, ByVal My_CurrentElementCount As Integer)
         On Error GoTo Fehler
         ' Must run before My_ElementType is built below, since it sets the shared
         ' My_AktuellElementType that is read there.
@@ -195,12 +194,7 @@ Fehler:
         Else
             My_ElementLineWeight = CStr(My_CurrentElement.LineWeight)
         End If
-        Dim Index As Integer = CInt(My_CurrentElementCount)
-        DataView.Rows.Add(Index, My_ElementDgnID, My_ElementDgnID64, My_CurrentElement.IscomplexElement, My_ElementType, My_ElementLevel, My_ElementColor, My_ElementLineStyle, My_ElementLineWeight)
-        Dim s As String = CStr(My_CurrentElementCount)
-        For n As Integer = 1 To 6 - s.Length Step 1
-            s = "0" & s
-        Next
+        DataView.Rows.Add(My_CurrentElementCount, My_ElementDgnID, My_ElementDgnID64, My_CurrentElement.IscomplexElement, My_ElementType, My_ElementLevel, My_ElementColor, My_ElementLineStyle, My_ElementLineWeight)
         Exit Sub
 Fehler:
         ' Errors with this number resume at the next statement silently. They are neither counted
@@ -225,7 +219,7 @@ Fehler:
             ObjWriteErrorLog.WriteLine("***")
             Resume Next
         Else
-            Dim MyError As New Object
+            Dim MyError As MsgBoxResult
             MyError = MsgBox("Modul: ElementInformationenAuslesen" & vbNewLine & _
             "Fehler-Nummer: " & Err.Number & _
             "; Fehler-Beschreibung: " & Err.Description, MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Critical, "Fehlermeldung")
@@ -449,9 +443,9 @@ Fehler:
             TextFileName.BackColor = Color.Yellow
         End If
     End Sub
-    Private Sub ÖffnenToolStripMenuItem_Click1(ByVal sender As Object, ByVal e As EventArgs) Handles ÖffnenToolStripMenuItem.Click
+    Private Sub ÖffnenToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ÖffnenToolStripMenuItem.Click
         Dim OpenFileDialog1 As New OpenFileDialog
-        Dim MyFileName As New Object
+        Dim MyFileStream As FileStream
         OpenFileDialog1.InitialDirectory = My.Application.Info.DirectoryPath
         OpenFileDialog1.Filter = "Microstation Zeichnungsdatei (*.dgn)|*.dgn|Alle Dateien (*.*)|*.*"
         OpenFileDialog1.FilterIndex = 1
@@ -459,19 +453,19 @@ Fehler:
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
             ' OpenFile returns a stream; its Name supplies the full path that is written into the
             ' text box.
-            MyFileName = OpenFileDialog1.OpenFile()
+            MyFileStream = OpenFileDialog1.OpenFile()
         Else
             Exit Sub
         End If
-        If TextFileName.Text <> MyFileName.Name() Then
-            TextFileName.Text = MyFileName.Name()
+        If TextFileName.Text <> MyFileStream.Name() Then
+            TextFileName.Text = MyFileStream.Name()
         End If
-        MyFileName.Close()
+        MyFileStream.Close()
     End Sub
 #End Region
 
 #Region "Alle Menues"
-    Private Sub BeendenToolStripMenuItem_Click1(ByVal sender As Object, ByVal e As EventArgs) Handles BeendenToolStripMenuItem.Click
+    Private Sub BeendenToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BeendenToolStripMenuItem.Click
         Me.Close()
     End Sub
     Private Sub InhaltToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InhaltToolStripMenuItem.Click
@@ -522,11 +516,9 @@ Fehler:
             Exit Sub
         End If
         Dim MySaveFileDialog As New SaveFileDialog()
-        Dim MyVar As New Object
         MySaveFileDialog.InitialDirectory = My.Application.Info.DirectoryPath
         MySaveFileDialog.Filter = "DGN Fileinfo Logfile (*.log)|*.log|Textdatei (*.txt)|*.txt|All files (*.*)|*.*"
         MySaveFileDialog.FilterIndex = 1
-        MyVar = TextFileName.Text.Length - TextFileName.Text.LastIndexOf("\") - 5
         ' Suggests the design file name without folder and without a four-character extension. For
         ' example, "C:\p\plan.dgn" has length 13 and its last backslash at index 4; Mid starts at
         ' position 6 with length 13 - 4 - 5 = 4, giving "plan".
@@ -643,7 +635,7 @@ Fehler:
                 ObjWriteErrorLog.WriteLine("***")
                 Resume Next
             Else
-                Dim MyError As New Object
+                Dim MyError As MsgBoxResult
                 MyError = MsgBox("Modul: Druck_Initialisierung" & vbNewLine & _
                 "Fehler-Nummer: " & Err.Number & _
                 "; Fehler-Beschreibung: " & Err.Description, MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Critical, "Fehlermeldung")
@@ -708,7 +700,7 @@ Fehler:
             '**** Select die gewünschten Werte
             For i = 0 To My_ComboBoxArray.Length - 1 Step 1
                 My_ComboBoxArray(i).Items.Clear()
-                My_ComboBoxArray(i).Items.Add("(Alle)")
+                My_ComboBoxArray(i).Items.Add(AlleWerte)
                 My_ComboBoxArray(i).SelectedIndex = 0
                 My_ComboBoxArray(i).BackColor = Color.White
             Next
@@ -770,7 +762,7 @@ Fehler:
             Next
         End If
         If LokalerFilterStatus = False Then
-            Dim ComboBoxFill As New Object
+            Dim ComboBoxFill As Object
             For i = 0 To My_ComboBoxArray.Length - 1 Step 1
                 '**** Fülle die Werte für die Filterung ein
                 Call SpaltenFiltern(i)
@@ -911,10 +903,9 @@ Fehler:
     ''' </summary>
     Private Sub My_ComboBoxArray_DropDownClosed(ByVal sender As Object, ByVal e As EventArgs)
         Dim LoopCount As Integer
-        Dim RealSender As ComboBox = DirectCast(sender, ComboBox)
         LoopCount = -1
         For LoopCount = LBound(My_ComboBoxArray) To UBound(My_ComboBoxArray)
-            If My_ComboBoxArray(LoopCount) Is RealSender Then
+            If My_ComboBoxArray(LoopCount) Is sender Then
                 Exit For
             End If
         Next
