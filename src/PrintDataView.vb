@@ -8,14 +8,14 @@ Public Class PrintDataView
     Dim PDVPreview As New PrintPreviewDialog
 
     Sub Preview()
-        Dim T As Integer
-        T = Form1.TextFileName.Text.LastIndexOf("\") + 2
-        Dim Z As Integer
+        Dim NameStart As Integer
+        NameStart = Form1.TextFileName.Text.LastIndexOf("\") + 2
+        Dim NameLength As Integer
         ' Keeps the name between the last backslash and a four-character extension. For example,
-        ' "C:\a\b.dgn" has its last backslash at index 4, so T = 6 and Z = 10 - 4 - 5 = 1, which
-        ' gives "b".
-        Z = Form1.TextFileName.Text.Length - Form1.TextFileName.Text.LastIndexOf("\") - 5
-        PDV.DocumentName = Mid(Form1.TextFileName.Text, T, Z)
+        ' "C:\a\b.dgn" has its last backslash at index 4, so NameStart = 6 and
+        ' NameLength = 10 - 4 - 5 = 1, which gives "b".
+        NameLength = Form1.TextFileName.Text.Length - Form1.TextFileName.Text.LastIndexOf("\") - 5
+        PDV.DocumentName = Mid(Form1.TextFileName.Text, NameStart, NameLength)
         PDVPreview.Document = PDV
         PDVPreview.ShowDialog()
     End Sub
@@ -25,7 +25,6 @@ Public Class PrintDataView
     End Sub
 
     Sub PDV_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PDV.PrintPage
-        'Print code goes here
         Dim bounds As Rectangle = e.MarginBounds
         If bounds.Width >= Form1.PrintTotalWidth Then
             e.Graphics.ScaleTransform(1.0, 1.0)
@@ -49,9 +48,8 @@ Public Class PrintDataView
         Dim i As Integer
         Dim filterCount As Integer = 0
 
-        ' Here x holds the vertical position and y the left edge of each column.
-        Dim x As Integer = e.MarginBounds.Top()
-        Dim y As Integer = e.MarginBounds.Left()
+        Dim y As Integer = e.MarginBounds.Top()
+        Dim x As Integer = e.MarginBounds.Left()
         Dim w As Integer
         Dim h As Integer
 
@@ -63,10 +61,10 @@ Public Class PrintDataView
             w = column.Width
             h = Form1.DataView.Font.Height + 2
 
-            Form1.PrintColumnLefts.Add(y)
+            Form1.PrintColumnLefts.Add(x)
             Form1.PrintColumnWidths.Add(w)
             Form1.PrintColumnTypes.Add(column.GetType)
-            y += w
+            x += w
         Next
 
         Dim totalRows As Integer = 0
@@ -84,14 +82,14 @@ Public Class PrintDataView
 
                 ' Returns before PrintRowPos is advanced, so the row that did not fit is the first
                 ' row printed on the next page.
-                If (x + h >= e.MarginBounds.Height + e.MarginBounds.Top()) Then
+                If (y + h >= e.MarginBounds.Height + e.MarginBounds.Top()) Then
                     If Form1.PrintPageNo = 1 Then
 
 
                         ' Worked out once, on page one, from how many rows fit there. filterCount
                         ' is the rows drawn so far. For example, with 100 visible rows and 39
                         ' drawn, 100 / 39 rounds up to 3 pages.
-                        Form1.PrintPageCount = Math.Ceiling(totalRows / filterCount).ToString
+                        Form1.PrintPageCount = Math.Ceiling(totalRows / filterCount)
 
 
                     End If
@@ -113,29 +111,29 @@ Public Class PrintDataView
                         e.Graphics.DrawString(dateiText, Form1.DataView.Font, Brushes.Black, e.MarginBounds.Left(), e.MarginBounds.Top() - 20)
 
 
-                        x = e.MarginBounds.Top
+                        y = e.MarginBounds.Top
 
                         If Form1.My_FilterStatus = True Then
                             If Form1.ToolStripStatusLabel.Text <> "Bereit" Then
-                                e.Graphics.DrawString("Gefiltert: " & Form1.ToolStripStatusLabel.Text, printFont, Brushes.Blue, e.MarginBounds.Left, x)
-                                x = x + h
+                                e.Graphics.DrawString("Gefiltert: " & Form1.ToolStripStatusLabel.Text, printFont, Brushes.Blue, e.MarginBounds.Left, y)
+                                y = y + h
 
                                 ' Filter boxes are matched to columns by index, so there must be
                                 ' no more of them than there are columns.
                                 For i = 0 To Form1.My_ComboBoxArray.Length - 1
-                                    e.Graphics.FillRectangle(New SolidBrush(Form1.My_ComboBoxArray(i).BackColor), Form1.PrintColumnLefts(i), x, Form1.PrintColumnWidths(i), h)
-                                    e.Graphics.DrawRectangle(Pens.Black, Form1.PrintColumnLefts(i), x, Form1.PrintColumnWidths(i), h)
-                                    e.Graphics.DrawString(Form1.My_ComboBoxArray(i).Text, printFont, New SolidBrush(Color.Blue), New RectangleF(Form1.PrintColumnLefts(i), x, Form1.PrintColumnWidths(i), h), Form1.PrintStringFormat)
+                                    e.Graphics.FillRectangle(New SolidBrush(Form1.My_ComboBoxArray(i).BackColor), Form1.PrintColumnLefts(i), y, Form1.PrintColumnWidths(i), h)
+                                    e.Graphics.DrawRectangle(Pens.Black, Form1.PrintColumnLefts(i), y, Form1.PrintColumnWidths(i), h)
+                                    e.Graphics.DrawString(Form1.My_ComboBoxArray(i).Text, printFont, New SolidBrush(Color.Blue), New RectangleF(Form1.PrintColumnLefts(i), y, Form1.PrintColumnWidths(i), h), Form1.PrintStringFormat)
                                 Next
-                                x = x + h
+                                y = y + h
                             End If
                         End If
 
                         i = 0
                         For Each column As DataGridViewColumn In Form1.DataView.Columns
-                            e.Graphics.FillRectangle(New SolidBrush(Color.LightGray), Form1.PrintColumnLefts(i), x, Form1.PrintColumnWidths(i), h)
-                            e.Graphics.DrawRectangle(Pens.Black, Form1.PrintColumnLefts(i), x, Form1.PrintColumnWidths(i), h)
-                            e.Graphics.DrawString(column.HeaderText, printFont, New SolidBrush(column.InheritedStyle.ForeColor), New RectangleF(Form1.PrintColumnLefts(i), x, Form1.PrintColumnWidths(i), h), Form1.PrintStringFormat)
+                            e.Graphics.FillRectangle(New SolidBrush(Color.LightGray), Form1.PrintColumnLefts(i), y, Form1.PrintColumnWidths(i), h)
+                            e.Graphics.DrawRectangle(Pens.Black, Form1.PrintColumnLefts(i), y, Form1.PrintColumnWidths(i), h)
+                            e.Graphics.DrawString(column.HeaderText, printFont, New SolidBrush(column.InheritedStyle.ForeColor), New RectangleF(Form1.PrintColumnLefts(i), y, Form1.PrintColumnWidths(i), h), Form1.PrintStringFormat)
                             i += 1
                         Next
 
@@ -143,7 +141,7 @@ Public Class PrintDataView
 
                     End If
                     ' Moves down past the header row or the row before before this row is drawn.
-                    x += h
+                    y += h
                     i = 0
 
                     For Each cell As DataGridViewCell In r.Cells
@@ -151,7 +149,7 @@ Public Class PrintDataView
                         ' border.
                         If (Form1.PrintColumnTypes(i) Is GetType(DataGridViewTextBoxColumn)) OrElse (Form1.PrintColumnTypes(i) Is GetType(DataGridViewLinkColumn)) Then
 
-                            e.Graphics.DrawString(Convert.ToString(cell.Value), printFont, New SolidBrush(cell.InheritedStyle.ForeColor), New RectangleF(Form1.PrintColumnLefts(i), x, Form1.PrintColumnWidths(i), h), Form1.PrintStringFormat)
+                            e.Graphics.DrawString(Convert.ToString(cell.Value), printFont, New SolidBrush(cell.InheritedStyle.ForeColor), New RectangleF(Form1.PrintColumnLefts(i), y, Form1.PrintColumnWidths(i), h), Form1.PrintStringFormat)
 
                         ElseIf (Form1.PrintColumnTypes(i) Is GetType(DataGridViewButtonColumn)) Then
 
@@ -161,7 +159,7 @@ Public Class PrintDataView
                             Form1.PrintButton.Size = New Size(Form1.PrintColumnWidths(i), h) 'new size
                             Dim bmp As New Bitmap(Form1.PrintButton.Width, Form1.PrintButton.Height) 'create a bitmap
                             Form1.PrintButton.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height)) 'draw button to bitmap
-                            e.Graphics.DrawImage(bmp, New Point(Form1.PrintColumnLefts(i), x)) 'draw bitmap to print graphics
+                            e.Graphics.DrawImage(bmp, New Point(Form1.PrintColumnLefts(i), y)) 'draw bitmap to print graphics
                             bmp.Dispose()
 
                         ElseIf (Form1.PrintColumnTypes(i) Is GetType(DataGridViewCheckBoxColumn)) Then
@@ -174,7 +172,7 @@ Public Class PrintDataView
                             ' Centres the 14x14 box in a white bitmap the size of the cell. A 60
                             ' by 18 cell puts it at (23, 2).
                             Form1.PrintCheckbox.DrawToBitmap(bmp, New Rectangle((bmp.Width - Form1.PrintCheckbox.Width) / 2, (bmp.Height - Form1.PrintCheckbox.Height) / 2, Form1.PrintCheckbox.Width, Form1.PrintCheckbox.Height))
-                            e.Graphics.DrawImage(bmp, New Point(Form1.PrintColumnLefts(i), x))
+                            e.Graphics.DrawImage(bmp, New Point(Form1.PrintColumnLefts(i), y))
                             objGraphics.Dispose()
                             bmp.Dispose()
 
@@ -184,24 +182,24 @@ Public Class PrintDataView
 
                             Dim bmp As New Bitmap(Form1.PrintComboBox.Width, Form1.PrintComboBox.Height)
                             Form1.PrintComboBox.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
-                            e.Graphics.DrawImage(bmp, New Point(Form1.PrintColumnLefts(i), x))
+                            e.Graphics.DrawImage(bmp, New Point(Form1.PrintColumnLefts(i), y))
                             bmp.Dispose()
                             ' The combo box is drawn without text, and the value is drawn over it.
                             ' The width is cut by 16 so the text stays clear of the drop-down
                             ' arrow.
-                            e.Graphics.DrawString(Convert.ToString(cell.Value), cell.InheritedStyle.Font, New SolidBrush(cell.InheritedStyle.ForeColor), New RectangleF(Form1.PrintColumnLefts(i) + 1, x, Form1.PrintColumnWidths(i) - 16, h), Form1.PrintStringFormatComboBox)
+                            e.Graphics.DrawString(Convert.ToString(cell.Value), cell.InheritedStyle.Font, New SolidBrush(cell.InheritedStyle.ForeColor), New RectangleF(Form1.PrintColumnLefts(i) + 1, y, Form1.PrintColumnWidths(i) - 16, h), Form1.PrintStringFormatComboBox)
 
                         ElseIf (Form1.PrintColumnTypes(i) Is GetType(DataGridViewImageColumn)) Then
-                            Dim cellSize As New Rectangle(Form1.PrintColumnLefts(i), x, Form1.PrintColumnWidths(i), h)
+                            Dim cellSize As New Rectangle(Form1.PrintColumnLefts(i), y, Form1.PrintColumnWidths(i), h)
                             Dim imageSize As System.Drawing.Size = CType(cell.Value, Image).Size
                             ' Images are centred at their own size and are not scaled to fit the
                             ' cell.
                             e.Graphics.DrawImage(cell.Value, New Rectangle(Form1.PrintColumnLefts(i) + CInt((cellSize.Width - imageSize.Width) / 2), _
-                                        x + CInt((cellSize.Height - imageSize.Height) / 2), _
+                                        y + CInt((cellSize.Height - imageSize.Height) / 2), _
                                         CType(cell.Value, Image).Width, CType(cell.Value, Image).Height))
                         End If
 
-                        e.Graphics.DrawRectangle(Pens.Black, Form1.PrintColumnLefts(i), x, Form1.PrintColumnWidths(i), h)
+                        e.Graphics.DrawRectangle(Pens.Black, Form1.PrintColumnLefts(i), y, Form1.PrintColumnWidths(i), h)
                         i += 1
 
                     Next cell
